@@ -1,0 +1,34 @@
+Option Explicit On
+Option Strict On
+Option Infer On
+Module Launcher
+#Region "フィールド"
+    Public Const z1AppId As String = "mcb3"              'アプリケーション ID
+    Public Const z1AppNme As String = "『マルチクリック番 3.0』"
+#End Region
+    <STAThread>
+    Public Sub Main()
+        Dim lp = Environment.GetCommandLineArgs
+        Dim igStp As Boolean = False
+        ' Element 0 is the program path, so every argument including it is checked; the match is
+        ' exact and case-sensitive.
+        For Each lpi As String In lp
+            If lpi = z1AppId Then
+                igStp = True
+            End If
+        Next
+        ' Without that argument no window opens; the program simply exits.
+        If igStp = False Then
+        Else
+            Application.EnableVisualStyles()
+            Dim f = New CounterForm
+            With f
+                .Cursor = Cursors.WaitCursor
+                .ShowDialog()
+                .Dispose()
+            End With
+        End If
+        Application.Exit()
+        End
+    End Sub
+End Module
