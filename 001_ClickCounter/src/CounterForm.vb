@@ -5,8 +5,8 @@ Option Infer On
 Public Class CounterForm
 
     'フォームの定型表示位置
-    '・フォームロード：FormHelper.a_FrmHid(me,true)
-    '・フォームのシェイン後：FormHelper.a_FrmCtr(me,false)
+    '・フォームロード：FormUtilities.a_FrmHid(me,true)
+    '・フォームのシェイン後：FormUtilities.a_FrmCtr(me,false)
 
 #Region "定数"
     Private Const z2FrmTtl As String = "クリックテスト" 'サブプロジェクトの機能名
@@ -25,13 +25,13 @@ Public Class CounterForm
 #Region "モジュール"
 #Region "Formモジュール CLK"
     Private Sub CounterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormHelper.a_FrmHid(Me, True) 'フォームを非表示にする
+        FormUtilities.a_FrmHid(Me, True) 'フォームを非表示にする
         aClk_Prp() 'フォームのプロパティ
     End Sub
 
     Private Sub CounterForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.BtnRst1.Focus()
-        FormHelper.a_FrmCtr(Me, False) 'フォームを中央ぞろえにする 
+        FormUtilities.a_FrmCtr(Me, False) 'フォームを中央ぞろえにする 
         Me.Cursor = Cursors.Default
     End Sub
     Private Sub BtnClo1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClo1.Click
@@ -51,7 +51,7 @@ Public Class CounterForm
     End Sub
 
     Private Sub PicImg1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicImg1.Click
-        FormHelper.a_HidVer("『マルチクリック番 3.0』", "＜ツール 省略＞")
+        FormUtilities.a_HidVer("『マルチクリック番 3.0』", "＜ツール 省略＞")
     End Sub
 
 #End Region 'Formモジュール

@@ -43,6 +43,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")> _
+        Public Property n1KndSvr() As Integer
+            Get
+                Return CType(Me("n1KndSvr"), Integer)
+            End Get
+            Set(ByVal value As Integer)
+                Me("n1KndSvr") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
