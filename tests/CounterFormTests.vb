@@ -22,9 +22,7 @@ Public Class CounterFormTests
     Public Sub Start_CentredShowingZero()
         Using oFrm As New CounterForm
             ShowForm(oFrm)
-            Dim oScr As Rectangle = Screen.FromControl(oFrm).WorkingArea
-            Assert.Equal(oScr.Left + (oScr.Width - oFrm.Width) \ 2, oFrm.Left)
-            Assert.Equal(oScr.Top + (oScr.Height - oFrm.Height) \ 2, oFrm.Top)
+            AssertCentred(oFrm)
             Assert.Equal(1.0, oFrm.Opacity)
             Assert.Equal("0", CelTxt(oFrm))
         End Using

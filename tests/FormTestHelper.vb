@@ -17,6 +17,13 @@ Module FormTestHelper
         Next
     End Sub
 
+    ''' <summary>フォームが画面の中央にあることを確かめる。</summary>
+    Public Sub AssertCentred(ByVal oFrm As Form)
+        Dim oScr As Rectangle = Screen.FromControl(oFrm).WorkingArea
+        Assert.Equal(oScr.Left + (oScr.Width - oFrm.Width) \ 2, oFrm.Left)
+        Assert.Equal(oScr.Top + (oScr.Height - oFrm.Height) \ 2, oFrm.Top)
+    End Sub
+
     ''' <summary>ピクチャーボックスをクリックする。</summary>
     Public Sub ClickPicture(ByVal oPic As PictureBox)
         GetType(PictureBox).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oPic, New Object() {EventArgs.Empty})

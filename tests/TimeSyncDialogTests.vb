@@ -32,9 +32,7 @@ Public Class TimeSyncDialogTests
             Using oDlg As New TimeSyncDialog
                 ShowForm(oDlg)
                 Assert.Equal(nKnd - 1, oDlg.CboSel1.SelectedIndex)
-                Dim oScr As Rectangle = Screen.FromControl(oDlg).WorkingArea
-                Assert.Equal(oScr.Left + (oScr.Width - oDlg.Width) \ 2, oDlg.Left)
-                Assert.Equal(oScr.Top + (oScr.Height - oDlg.Height) \ 2, oDlg.Top)
+                AssertCentred(oDlg)
                 Assert.True(oDlg.TopMost)
             End Using
         Next
