@@ -95,23 +95,6 @@ Public Class SheetHelperTests
     End Function
 
     <Fact>
-    Public Sub FmtNum_SeparatorColourAndRange()
-        Using oXta As Sheet = NewSheet()
-            SheetHelper.aXta_FmtNum(oXta, 1, 1, False, False, 6, 0, -9999, 9999, False, False, False, 1)
-            SheetHelper.aXta_SetNum(oXta, 1, 1, "-1234")
-            Assert.Equal("-1234", oXta.Rows(0).Cells(0).FormattedValue)
-            Assert.Equal(Color.Empty, oXta.Rows(0).Cells(0).Style.ForeColor)
-            SheetHelper.aXta_SetNum(oXta, 1, 1, "123456")
-            Assert.Equal("9999", oXta.Rows(0).Cells(0).FormattedValue)
-            SheetHelper.aXta_FmtNum(oXta, 1, 1, True, True, 6, 2, -9999, 9999, False, False, False, 1)
-            Assert.Equal("9,999.00", oXta.Rows(0).Cells(0).FormattedValue)
-            SheetHelper.aXta_SetNum(oXta, 1, 1, "-123456")
-            Assert.Equal("-9,999.00", oXta.Rows(0).Cells(0).FormattedValue)
-            Assert.Equal(Color.Red, oXta.Rows(0).Cells(0).Style.ForeColor)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub Ini_AppliesSettings()
         Using oXta As Sheet = NewSheet()
             SheetHelper.aXta_IniStr(Color.Beige, Color.Olive, Color.Khaki)

@@ -2,6 +2,9 @@ Option Strict On
 Option Explicit On
 
 Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading.Tasks
 Imports TimeSync
 
 ''' <summary>TimeSync の時刻同期ダイアログ（時刻サーバは stubs/chrony.conf の chronyd）</summary>
@@ -72,6 +75,17 @@ Public Class TimeSyncDialogTests
                 ClickEnt(oDlg)
                 Assert.Matches("^日本標準時サーバの時刻同期で、エラー（\d+）がありました。\r\n\r\nエラー内容： .+", FormUtilities.q0Msg)
                 Assert.True(oDlg.Visible)
+                Using oSvr As New UdpClient(New IPEndPoint(IPAddress.Loopback, 123)) '応答が 10 秒遅れる時刻サーバ
+                    Task.Delay(10000).ContinueWith(
+                        Sub()
+                            Dim oCli As New IPEndPoint(IPAddress.Any, 0)
+                            Dim nDat() As Byte = oSvr.Receive(oCli)
+                            Array.Copy(nDat, 40, nDat, 24, 8)
+                            oSvr.Send(nDat, 48, oCli)
+                        End Sub)
+                    ClickEnt(oDlg) '応答を待つのは 5 秒まで
+                    Assert.StartsWith("日本標準時サーバの時刻同期で、エラー", FormUtilities.q0Msg)
+                End Using
             End Using
             Assert.Equal(1, ServerConfig.n1KndSvr)
         Finally

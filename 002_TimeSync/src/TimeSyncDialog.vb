@@ -119,43 +119,45 @@ Public Class TimeSyncDialog
 
         Try
             Dim ipAny As New IPEndPoint(IPAddress.Any, 0)
-            Dim udp As New UdpClient(ipAny)
-            udp.Connect(qServer, 123) '時刻サーバー以外からの受信を受け付けない
+            Using udp As New UdpClient(ipAny)
+                udp.Client.ReceiveTimeout = 5000 '応答は 5 秒まで待つ
+                udp.Connect(qServer, 123) '時刻サーバー以外からの受信を受け付けない
 
-            Dim data(47) As Byte
-            ' Only the first header byte is set; every other byte of the 48-byte request stays
-            ' zero except the nonce below.
-            data(0) = 11 '送信データ
-            Dim nonce(7) As Byte
-            Using rng As New RNGCryptoServiceProvider()
-                rng.GetBytes(nonce)
+                Dim data(47) As Byte
+                ' Only the first header byte is set; every other byte of the 48-byte request stays
+                ' zero except the nonce below.
+                data(0) = 11 '送信データ
+                Dim nonce(7) As Byte
+                Using rng As New RNGCryptoServiceProvider()
+                    rng.GetBytes(nonce)
+                End Using
+                Array.Copy(nonce, 0, data, 40, 8) '送信タイムスタンプ（応答の originate と照合）
+                udp.Send(data, data.GetLength(0)) '時刻サーバーに問い合わせ
+                Dim ResData() As Byte
+                ' Replies shorter than 48 bytes or not echoing the nonce are dropped and the wait
+                ' continues.
+                Do
+                    ResData = udp.Receive(ipAny) '応答の受信
+                Loop Until bTme_RspChk(ResData, nonce)
+
+                '帰ってきたデータをローカルの時間に変換するための計算
+                Sec = CLng(((ResData(40) * (2 ^ 24)) + (ResData(41) * (2 ^ 16)) + (ResData(42) * (2 ^ 8)) + ResData(43)))
+                ' For example, Sec = 90061 gives 1 day, 1 hour, 1 minute and 1 second.
+                dys = Sec \ (60 * 60 * 24) : RemSec = Sec Mod (60 * 60 * 24)
+                hrs = RemSec \ (60 * 60) : RemSec = RemSec Mod (60 * 60)
+                mns = RemSec \ 60 : RemSec = RemSec Mod 60
+                td = CDate("1900/01/01")
+                td = td.AddDays(dys)
+                td = td.AddHours(hrs)
+                td = td.AddMinutes(mns)
+                td = td.AddSeconds(RemSec)
+                ' The server time is UTC; a fixed 9 hours gives Japan Standard Time, whatever time
+                ' zone the PC is set to.
+                td = td.AddHours(9)
+
+                Microsoft.VisualBasic.DateAndTime.TimeOfDay = td  '時刻の設定
+                Microsoft.VisualBasic.DateAndTime.Today = td  '日付の設定
             End Using
-            Array.Copy(nonce, 0, data, 40, 8) '送信タイムスタンプ（応答の originate と照合）
-            udp.Send(data, data.GetLength(0)) '時刻サーバーに問い合わせ
-            Dim ResData() As Byte
-            ' Replies shorter than 48 bytes or not echoing the nonce are dropped and the wait
-            ' continues.
-            Do
-                ResData = udp.Receive(ipAny) '応答の受信
-            Loop Until bTme_RspChk(ResData, nonce)
-
-            '帰ってきたデータをローカルの時間に変換するための計算
-            Sec = CLng(((ResData(40) * (2 ^ 24)) + (ResData(41) * (2 ^ 16)) + (ResData(42) * (2 ^ 8)) + ResData(43)))
-            ' For example, Sec = 90061 gives 1 day, 1 hour, 1 minute and 1 second.
-            dys = Sec \ (60 * 60 * 24) : RemSec = Sec Mod (60 * 60 * 24)
-            hrs = RemSec \ (60 * 60) : RemSec = RemSec Mod (60 * 60)
-            mns = RemSec \ 60 : RemSec = RemSec Mod 60
-            td = CDate("1900/01/01")
-            td = td.AddDays(dys)
-            td = td.AddHours(hrs)
-            td = td.AddMinutes(mns)
-            td = td.AddSeconds(RemSec)
-            ' The server time is UTC; a fixed 9 hours gives Japan Standard Time, whatever time
-            ' zone the PC is set to.
-            td = td.AddHours(9)
-
-            Microsoft.VisualBasic.DateAndTime.TimeOfDay = td  '時刻の設定
-            Microsoft.VisualBasic.DateAndTime.Today = td  '日付の設定
 
 
         Catch ex As Exception
