@@ -8,17 +8,17 @@ Module Launcher
 #End Region
     <STAThread>
     Public Sub Main()
-        Dim lp = Environment.GetCommandLineArgs
-        Dim igStp As Boolean = False
+        Dim qArgs = Environment.GetCommandLineArgs
+        Dim bAppId As Boolean = False
         ' Element 0 is the program path, so every argument including it is checked; the match is
         ' exact and case-sensitive.
-        For Each lpi As String In lp
-            If lpi = z1AppId Then
-                igStp = True
+        For Each qArg As String In qArgs
+            If qArg = z1AppId Then
+                bAppId = True
             End If
         Next
         ' Without that argument no window opens; the program simply exits.
-        If igStp = False Then
+        If bAppId = False Then
         Else
             Application.EnableVisualStyles()
             Dim f = New CounterForm
