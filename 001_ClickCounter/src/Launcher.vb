@@ -18,11 +18,9 @@ Module Launcher
             End If
         Next
         ' Without that argument no window opens; the program simply exits.
-        If bAppId = False Then
-        Else
+        If bAppId Then
             Application.EnableVisualStyles()
-            Dim f = New CounterForm
-            With f
+            With New CounterForm
                 .Cursor = Cursors.WaitCursor
                 .ShowDialog()
                 .Dispose()
